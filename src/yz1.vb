@@ -1,0 +1,13 @@
+Imports System.IO
+
+Public Class yz1
+    Dim path As String = Directory.GetCurrentDirectory() + "\test.ini"    '定义test.ini
+    '模块声明
+    Private Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
+    '保存新密码
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        WritePrivateProfileString("passwd", "pw", TextBox1.Text, path)
+        MsgBox("设置完成", MsgBoxStyle.OkOnly, "完成！")
+        Me.Close()
+    End Sub
+End Class
