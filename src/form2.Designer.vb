@@ -51,6 +51,7 @@ Partial Class form2
         Me.Controls.Add(Me.TextBox1)
         Me.Name = "Form2"
         Me.Text = "密码验证"
+        Me.ShowInTaskbar = False
         Me.ResumeLayout(False)
         Me.PerformLayout()
 

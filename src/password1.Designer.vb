@@ -52,6 +52,7 @@ Partial Class password1
         Me.Controls.Add(Me.TextBox1)
         Me.Name = "password"
         Me.Text = "密码"
+        Me.ShowInTaskbar = False
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
