@@ -75,7 +75,7 @@ Public Class form2
     Dim AppPath As String
     Dim path As String
     Sub New()
-        AppPath = Directory.GetCurrentDirectory() '获取路径
+        AppPath = Application.StartupPath '获取路径
         path = AppPath + "\test.ini"    '定义test.ini
         InitializeComponent()
     End Sub

@@ -1,7 +1,5 @@
-Imports System.IO
-
 Public Class yz1
-    Dim path As String = Directory.GetCurrentDirectory() + "\test.ini"    '定义test.ini
+    Dim path As String = Application.StartupPath + "\test.ini"    '定义test.ini
     '模块声明
     Private Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
     '保存新密码

@@ -1,16 +1,18 @@
 Imports System.Threading
 
 ''' <summary>
-''' Runs the forms as the program joins them: My's default instances, and test.ini in the working
-''' folder, which each test sets to a new folder of its own.
+''' Runs the forms as the program joins them: My's default instances, and test.ini in the program's
+''' folder, which each test empties. The working folder is a new folder of each test's own.
 ''' </summary>
 Public MustInherit Class FormsTest
     Implements IDisposable
 
     Protected ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
     Private ReadOnly oldFolder As String = Directory.GetCurrentDirectory()
+    Protected Shared ReadOnly Ini As String = Path.Combine(Application.StartupPath, "test.ini")
 
     Sub New()
+        File.Delete(Ini)
         Directory.CreateDirectory(Folder)
         Directory.SetCurrentDirectory(Folder)
     End Sub
@@ -22,11 +24,11 @@ Public MustInherit Class FormsTest
     End Property
 
     Protected Sub SavePassword(ByVal password As String)
-        File.WriteAllText(Path.Combine(Folder, "test.ini"), "[passwd]" & vbLf & "pw=" & password & vbLf)
+        File.WriteAllText(Ini, "[passwd]" & vbLf & "pw=" & password & vbLf)
     End Sub
 
     Protected Function SavedPassword() As String
-        Return New clsINI().INIRead(Folder + "\test.ini", "passwd", "pw")
+        Return New clsINI().INIRead(Ini, "passwd", "pw")
     End Function
 
     ''' <summary>Clicks the button, answers the message box it shows, and returns the box's caption (Nothing when none).</summary>
@@ -73,5 +75,6 @@ Public MustInherit Class FormsTest
         Next
         Directory.SetCurrentDirectory(oldFolder)
         Directory.Delete(Folder, True)
+        File.Delete(Ini)
     End Sub
 End Class

@@ -2,7 +2,7 @@ Public Class PasswordTests
     Inherits FormsTest
 
     <Fact>
-    Sub password1_saves_the_first_password()
+    Sub password1_saves_the_first_password_and_asks_for_it_from_another_working_folder()
         Dim form = Forms.password1
         form.Show()
         Assert.Equal("未设置密码请设置密码", form.Text)
@@ -10,6 +10,10 @@ Public Class PasswordTests
         Assert.Equal("完成！", Click(form.Button1))
         Assert.True(form.IsDisposed)
         Assert.Equal("first", SavedPassword())
+
+        Directory.SetCurrentDirectory(Path.GetTempPath())
+        Forms.password1.Show()
+        Assert.Equal("已设置密码，请输入旧密码", Forms.password1.Text)
     End Sub
 
     <Fact>
