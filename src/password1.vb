@@ -28,7 +28,10 @@ Public Class password1
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim savedPassword As String = GetINI("passwd", "pw", "", path)
         If savedPassword = "" Then
-            WriteINI("passwd", "pw", TextBox1.Text, path)
+            If WriteINI("passwd", "pw", TextBox1.Text, path) = 0 Then
+                MsgBox("设置失败", MsgBoxStyle.Critical, "失败！")
+                Exit Sub
+            End If
             Dim r As MsgBoxResult
             r = MsgBox("设置完成", MsgBoxStyle.OkOnly, "完成！")
             If r = MsgBoxResult.Ok Then
