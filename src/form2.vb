@@ -110,7 +110,7 @@ Public Class form2
     End Sub
 
 
-    Private Sub yz_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ShowInTaskbar = False
     End Sub
 End Class
