@@ -12,18 +12,18 @@ Public Class password1
     Private Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
     Private Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
     '读ini 文件
-    Function GetINI(ByVal Section As String, ByVal AppName As String, ByVal lpDefault As String, ByVal FileName As String) As String
+    Function GetINI(ByVal Section As String, ByVal KeyName As String, ByVal lpDefault As String, ByVal FileName As String) As String
         Dim intLen As Integer
         Dim Value As String
         Dim KeyValue As String
         Value = LSet(Value, 256)
-        intLen = GetPrivateProfileString(Section, AppName, lpDefault, Value, Len(Value), FileName)
+        intLen = GetPrivateProfileString(Section, KeyName, lpDefault, Value, Len(Value), FileName)
         KeyValue = Microsoft.VisualBasic.Left(Value, InStr(Value, Chr(0)) - 1)
         GetINI = KeyValue
     End Function
     '写 ini文件
-    Function WriteINI(ByVal Section As String, ByVal AppName As String, ByVal lpDefault As String, ByVal FileName As String) As Long
-        WriteINI = WritePrivateProfileString(Section, AppName, lpDefault, FileName)
+    Function WriteINI(ByVal Section As String, ByVal KeyName As String, ByVal lpString As String, ByVal FileName As String) As Long
+        WriteINI = WritePrivateProfileString(Section, KeyName, lpString, FileName)
     End Function
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim savedPassword As String = GetINI("passwd", "pw", "", path)
