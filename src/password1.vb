@@ -13,13 +13,10 @@ Public Class password1
     Private Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
     '读ini 文件
     Function GetINI(ByVal Section As String, ByVal KeyName As String, ByVal lpDefault As String, ByVal FileName As String) As String
-        Dim intLen As Integer
         Dim Value As String
-        Dim KeyValue As String
         Value = LSet(Value, 256)
-        intLen = GetPrivateProfileString(Section, KeyName, lpDefault, Value, Len(Value), FileName)
-        KeyValue = Microsoft.VisualBasic.Left(Value, InStr(Value, Chr(0)) - 1)
-        GetINI = KeyValue
+        GetPrivateProfileString(Section, KeyName, lpDefault, Value, Len(Value), FileName)
+        GetINI = Microsoft.VisualBasic.Left(Value, InStr(Value, Chr(0)) - 1)
     End Function
     '写 ini文件
     Function WriteINI(ByVal Section As String, ByVal KeyName As String, ByVal lpString As String, ByVal FileName As String) As Long
@@ -32,9 +29,7 @@ Public Class password1
                 MsgBox("设置失败", MsgBoxStyle.Critical, "失败！")
                 Exit Sub
             End If
-            Dim r As MsgBoxResult
-            r = MsgBox("设置完成", MsgBoxStyle.OkOnly, "完成！")
-            If r = MsgBoxResult.Ok Then
+            If MsgBox("设置完成", MsgBoxStyle.OkOnly, "完成！") = MsgBoxResult.Ok Then
                 Me.Close()
             End If
         ElseIf savedPassword <> "" Then
