@@ -1,6 +1,5 @@
 Option Explicit On
 
-Imports System.IO
 Imports System.Runtime.InteropServices
 
 Public Class clsINI

@@ -1,5 +1,3 @@
-Imports System.IO
-
 Public Class password1
     Dim AppPath As String
     Dim path As String
